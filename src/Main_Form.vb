@@ -652,7 +652,7 @@ Public Class Main_Form
 
                     Dim countR As Integer = Me.DGV_out.RowCount
 
-                    If n - countR > 0 Then Me.DGV_out.Rows.Add(n - countR)
+                    If n - countR > 0 Then Me.DGV_out.Rows.Add(n - countR + 1)
                     For i As Integer = 0 To n - 1
                         ' Filled on every body pass with the same values. Example: X0 = 0, h = 1,
                         ' n = 10 gives x = 0 to 9 km.
@@ -723,7 +723,7 @@ Public Class Main_Form
                     Next
 
                     Dim countR As Integer = Me.DGV_out.RowCount
-                    If n - countR > 0 Then Me.DGV_out.Rows.Add(n - countR)
+                    If n - countR > 0 Then Me.DGV_out.Rows.Add(n - countR + 1)
                     For i As Integer = 0 To n - 1
                         Me.DGV_out.Rows(i).Cells(0).Value = x(i)
                         Me.DGV_out.Rows(i).Cells(1).Value = Math.Round(gz(i), 3)

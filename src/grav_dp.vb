@@ -23,7 +23,7 @@ Public Class grav_dp
     ''' Gravity at k stations x0 + j*dx on level z0 from the polygon (xb, zb). Reversing the vertex
     ''' order flips the sign of every result.
     ''' </summary>
-    Public Shared Function FLCL1(ByVal k As Integer, ByVal x0 As Double, ByVal dx As Double, ByVal z0 As Double, ByVal n As Integer, ByVal xb() As Double, ByVal zb() As Double, ByVal sig As Double) As Double()
+    Public Shared Function grav_comp(ByVal k As Integer, ByVal x0 As Double, ByVal dx As Double, ByVal z0 As Double, ByVal n As Integer, ByVal xb() As Double, ByVal zb() As Double, ByVal sig As Double) As Double()
         Dim i As Integer
         Dim bb, bbb, al, ALs, bb2, del, delz, p, un2, un1, ang, faCL, angle As Double
         Dim xa, xa2, za, za2 As Double
@@ -88,6 +88,16 @@ Public Class grav_dp
         Next
         Return FLCL
 
+    End Function
+    ''' <summary>
+    ''' Gravity at each profile point (x(j), z(j)), each at its own level, from the polygon (xb, zb).
+    ''' </summary>
+    Public Shared Function grav_comp(ByVal x() As Double, ByVal z() As Double, ByVal n As Integer, ByVal xb() As Double, ByVal zb() As Double, ByVal sig As Double) As Double()
+        Dim FLCL(x.Length - 1) As Double
+        For j As Integer = 0 To x.Length - 1
+            FLCL(j) = grav_comp(1, x(j), 0, z(j), n, xb, zb, sig)(0)
+        Next
+        Return FLCL
     End Function
 
 

@@ -1,0 +1,3 @@
+Public Class DialSetting
+
+End Class
