@@ -55,7 +55,7 @@ Module DataProcess
     End Function
     ''' <summary>
     ''' Counts every non-DBNull cell in column K over all rows, then trims the count by the new-row
-    ''' setting.
+    ''' setting. DBNull cells are skipped, so the values keep their row order without gaps.
     ''' </summary>
     Public Function DGVRead(ByVal DGV As Windows.Forms.DataGridView, ByVal K As Integer) As Double()
 
@@ -78,8 +78,12 @@ Module DataProcess
         If Not DGV.AllowUserToAddRows Then l = 1 Else l = 2
         Dim Arr(Count2 - l) As Double
 
-        For i = 0 To Count2 - l
-            Arr(i) = DGV.Rows(i).Cells(K).Value
+        Dim m As Integer = 0
+        For i = 0 To RowCount - 1
+            If m <= Count2 - l AndAlso Not IsDBNull(DGV.Rows(i).Cells(K).Value) Then
+                Arr(m) = DGV.Rows(i).Cells(K).Value
+                m = m + 1
+            End If
         Next
 
 
@@ -157,6 +161,7 @@ Module DataProcess
         Dim ColumnCount As Integer = Cstop - Cstart + 1
         Dim Count As Integer = 0
         Dim RowCount2, ColumnCount2 As Integer
+        Dim l As Integer
 
         For i = 0 To RowCount - 1
             If Not IsDBNull(DGV.Rows(i).Cells(Cstart).Value) Then
@@ -167,12 +172,13 @@ Module DataProcess
             End If
         Next
 
-        ' The upper bound RowCount2 - 2 keeps one row fewer than counted. Eleven non-null rows
-        ' yield 10 rows.
-        Dim Arr(RowCount2 - 2, ColumnCount - 1) As Double
+        ' With the new-row line the upper bound RowCount2 - 2 leaves that line out. Eleven
+        ' non-null rows yield 10 rows.
+        If Not DGV.AllowUserToAddRows Then l = 1 Else l = 2
+        Dim Arr(RowCount2 - l, ColumnCount - 1) As Double
 
         For j = 0 To ColumnCount - 1
-            For i = 0 To RowCount2 - 2
+            For i = 0 To RowCount2 - l
 
                 Arr(i, j) = DGV.Rows(i).Cells(Cstart + j).Value
 
@@ -206,7 +212,7 @@ Module DataProcess
                 For i = 1 To ColumnCount2 - ColumnCount
                     DGV.Columns.Add("", "")
 
-                    DGV.Columns(i - 1).ValueType = GetType(Double)
+                    DGV.Columns(ColumnCount + i - 1).ValueType = GetType(Double)
                 Next
             End If
 
@@ -240,15 +246,15 @@ Module DataProcess
         ColumnCount1 = Arr1.GetLength(0)
         ColumnCount2 = Arr1.GetLength(1)
         If Not ns Then
-            If ColumnCount2 - ColumnCount > 0 Then
-                For i = 1 To ColumnCount2 - ColumnCount
+            If ColumnCount2 + st - ColumnCount > 0 Then
+                For i = 1 To ColumnCount2 + st - ColumnCount
                     DGV.Columns.Add("", "")
-                    DGV.Columns(i).ValueType = GetType(Double)
+                    DGV.Columns(ColumnCount + i - 1).ValueType = GetType(Double)
                 Next
             End If
 
         Else
-            For i = 0 To ColumnCount2 - 1
+            For i = 0 To ColumnCount2 + st - 1
                 DGV.Columns.Add("", "")
                 DGV.Columns(i).ValueType = GetType(Double)
             Next
@@ -324,7 +330,7 @@ Module DataProcess
         If ColumnCount - ColumnCount2 > 0 Then
             For i = 1 To ColumnCount - ColumnCount2
                 DGVout.Columns.Add("", "")
-                DGVout.Columns(i - 1).ValueType = DGVin.Columns(i - 1).ValueType
+                DGVout.Columns(ColumnCount2 + i - 1).ValueType = DGVin.Columns(ColumnCount2 + i - 1).ValueType
             Next
         End If
 

@@ -7,7 +7,8 @@ Imports Microsoft.VisualBasic.FileIO
 Public Class Main_Form
 
     ''' <summary>
-    ''' Number of live bodies. Only indices 0 to Ntel - 1 of DGV_in, sigma and telo are in use.
+    ''' Number of live bodies. Only indices 0 to Ntel - 1 of DGV_in and sigma are in use; telo
+    ''' holds the bodies of the last computation.
     ''' After a removal the arrays keep their old length and the disposed slot is overwritten by the
     ''' next Clone.
     ''' </summary>
@@ -285,9 +286,9 @@ Public Class Main_Form
             gr.DrawLine(New Pen(Color.Black, 1), CSng(wmax * 0.05), CSng(hmax * 0.95), CSng(wmax * 0.05), CSng(hmax * 0.05))
 
             'ищем максмин из массива Z
-            Dim lZ(Ntel - 1) As Double
+            Dim lZ(telo.Length - 1) As Double
 
-            For i As Integer = 0 To Ntel - 1
+            For i As Integer = 0 To telo.Length - 1
                 Dim bodyZ() As Double = telo(i).SetZ
                 lZ(i) = SPGDCalc.MinArr(bodyZ)
             Next
@@ -303,7 +304,7 @@ Public Class Main_Form
             End If
 
             If ComboBox1.SelectedIndex = 0 Then
-                For i As Integer = 0 To Ntel - 1
+                For i As Integer = 0 To telo.Length - 1
                     Dim xt() As Double = telo(i).SetX
                     Dim zt() As Double = telo(i).SetZ
 
@@ -531,7 +532,7 @@ Public Class Main_Form
         Dim VC As Integer
 
         VC = Me.DGV_in(0).RowCount
-        If XT.Length - VC > 0 Then Me.DGV_in(0).Rows.Add(XT.Length - VC + 1)
+        If XT.Length - VC + 1 > 0 Then Me.DGV_in(0).Rows.Add(XT.Length - VC + 1)
         For i As Integer = 0 To XT.Length - 1
             Me.DGV_in(0).Rows(i).Cells(0).Value = XT(i)
             Me.DGV_in(0).Rows(i).Cells(1).Value = ZT(i)
@@ -548,7 +549,7 @@ Public Class Main_Form
         Dim VC As Integer
 
         VC = Me.DGV_in(0).RowCount
-        If XT.Length - VC > 0 Then Me.DGV_in(0).Rows.Add(XT.Length - VC + 1)
+        If XT.Length - VC + 1 > 0 Then Me.DGV_in(0).Rows.Add(XT.Length - VC + 1)
         For i As Integer = 0 To XT.Length - 1
             Me.DGV_in(0).Rows(i).Cells(0).Value = XT(i)
             Me.DGV_in(0).Rows(i).Cells(1).Value = ZT(i)
@@ -557,7 +558,7 @@ Public Class Main_Form
         ' single body.
         Call btAdd_Click(sender, e)
         VC = Me.DGV_in(1).RowCount
-        If XT2.Length - VC > 0 Then Me.DGV_in(1).Rows.Add(XT2.Length - VC + 1)
+        If XT2.Length - VC + 1 > 0 Then Me.DGV_in(1).Rows.Add(XT2.Length - VC + 1)
         For i As Integer = 0 To XT2.Length - 1
             Me.DGV_in(1).Rows(i).Cells(0).Value = XT2(i)
             Me.DGV_in(1).Rows(i).Cells(1).Value = ZT2(i)
@@ -615,6 +616,7 @@ Public Class Main_Form
 
                 ReDim gz(n - 1)
                 ReDim x(n - 1)
+                z = Nothing
                 ReDim telo(Ntel - 1)
                 ' Column 0 of g holds the sum over all bodies and column j + 1 holds body j alone,
                 ' so ComboBox1 index k selects column k. ReDim also zeroes the array, which the +=
@@ -652,7 +654,7 @@ Public Class Main_Form
 
                     Dim countR As Integer = Me.DGV_out.RowCount
 
-                    If n - countR > 0 Then Me.DGV_out.Rows.Add(n - countR + 1)
+                    If n - countR + 1 > 0 Then Me.DGV_out.Rows.Add(n - countR + 1)
                     For i As Integer = 0 To n - 1
                         ' Filled on every body pass with the same values. Example: X0 = 0, h = 1,
                         ' n = 10 gives x = 0 to 9 km.
@@ -679,8 +681,8 @@ Public Class Main_Form
                     End If
                 End If
             ElseIf Me.RadioButton2.Checked Then
-                ' x and z are set only by btOpenRel. In fixed-step mode x is rebuilt, so an old x
-                ' alone is not enough.
+                ' x and z are set only by btOpenRel. In fixed-step mode x is rebuilt and z cleared,
+                ' so the profile has to be loaded again.
                 If x Is Nothing Or z Is Nothing Then
                     MessageBox.Show("Не задан файл профиля!", "Ошибка!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
@@ -723,7 +725,7 @@ Public Class Main_Form
                     Next
 
                     Dim countR As Integer = Me.DGV_out.RowCount
-                    If n - countR > 0 Then Me.DGV_out.Rows.Add(n - countR + 1)
+                    If n - countR + 1 > 0 Then Me.DGV_out.Rows.Add(n - countR + 1)
                     For i As Integer = 0 To n - 1
                         Me.DGV_out.Rows(i).Cells(0).Value = x(i)
                         Me.DGV_out.Rows(i).Cells(1).Value = Math.Round(gz(i), 3)
@@ -752,6 +754,7 @@ Public Class Main_Form
 
             Me.TextBoxCmd.Text = "Расчет произведен успешно!"
 
+            RemoveHandler Me.PicBox1.Paint, AddressOf graph1
             AddHandler Me.PicBox1.Paint, AddressOf graph1
             AddHandler Me.PicBox2.Paint, AddressOf graphSol
 
@@ -862,9 +865,11 @@ Public Class Main_Form
         If OpenDial.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             Dim naz As String = OpenDial.FileName
-            ' Cleared so that a failed or cancelled read cannot mix with the previous profile.
+            ' Cleared so that a failed or cancelled read cannot mix with the previous profile, and
+            ' the result of the previous points is dropped with them.
             Me.x = Nothing
             Me.z = Nothing
+            Me.g = Nothing
             Dim parser As TextFieldParser = New TextFieldParser(naz)
             Dim currentRow As String()
 
@@ -880,9 +885,16 @@ Public Class Main_Form
                     ReDim Preserve Me.x(current)
                     ReDim Preserve Me.z(current)
 
-                    currentRow = parser.ReadFields()
-                    Me.x(current) = CDbl(currentRow(0))
-                    Me.z(current) = CDbl(currentRow(1))
+                    Try
+                        currentRow = parser.ReadFields()
+                        Me.x(current) = CDbl(currentRow(0))
+                        Me.z(current) = CDbl(currentRow(1))
+                    Catch
+                        Me.x = Nothing
+                        Me.z = Nothing
+                        Me.TextBoxCmd.Text = "Ошибка! Проверьте файл профиля! Десятичный разделитель определен системой!!!"
+                        Exit While
+                    End Try
                     current = current + 1
 
                 End While

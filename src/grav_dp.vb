@@ -59,9 +59,9 @@ Public Class grav_dp
                 un1 = bb2 * delz - bb * za2
                 ang = bb2 * bb + za2 * delz
                 ' A negative dot product means the angle is beyond 90 degrees. Atan is shifted by
-                ' pi, with the sign chosen by faCL, to reach the right quadrant.
+                ' pi, with the sign of the cross product (faCL), to reach the right quadrant.
                 If ang < 0 Then
-                    faCL = bb2 * delz
+                    faCL = un1
                     If faCL < 0 Then
                         angle = Math.Atan(un1 / ang) - Math.PI
                     End If
@@ -77,7 +77,7 @@ Public Class grav_dp
                     angle = Math.Atan(un1 / ang) + u * Math.PI
                 End If
                 If ang = 0 Then
-                    angle = 0.5 * Math.PI
+                    angle = Math.Sign(un1) * 0.5 * Math.PI
                 End If
                 ' Two equal consecutive vertices make un1 and un2 both 0, giving NaN. A station on
                 ' a vertex makes the log infinite.

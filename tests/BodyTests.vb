@@ -19,6 +19,8 @@ Public Class BodyTests
 
     <Fact>
     Public Sub TestModelsFillTheGrids()
+        Ctl(Of DataGridView)("DGV_in1").Rows.Add(1, 1)
+        Ctl(Of DataGridView)("DGV_in1").Rows.Add(2, 2)
         Menu("Модель", "Тестовая модель1")
         Assert.Equal({6.0, 6, 4}, Column("DGV_in1", 0))
         Assert.Equal({2.0, 4, 4}, Column("DGV_in1", 1))

@@ -27,6 +27,43 @@ Public Class CalcTests
         Assert.Equal("Расчет произведен успешно!", Ctl(Of TextBox)("TextBoxCmd").Text)
         Assert.True(Pixels("PicBox1", Color.Red) > 0)
         Assert.True(Pixels("PicBox2", Color.DarkSlateBlue) > 0)
+
+        ' A row cleared between the vertices is left out of the body; one point more adds a row.
+        Dim grid As DataGridView = Ctl(Of DataGridView)("DGV_in1")
+        grid.Rows.Insert(1, 1)
+        grid(0, 1).Value = DBNull.Value
+        grid(1, 1).Value = DBNull.Value
+        Ctl(Of TextBox)("TextBox1").Text = "11"
+        Click("btCalc")
+        AssertColumn(Model1.Concat({2.708}).ToArray(), "DGV_out", 1)
+
+        ' A body added after the computation: the section still shows the computed model (drawn
+        ' with the form hidden, where a failing paint cannot raise its error box again and again).
+        Click("btAdd")
+        form.Hide()
+        Dim message = ExpectMessage()
+        Assert.True(Pixels("PicBox2", Color.DarkSlateBlue) > 0)
+        Assert.Null(message())
+    End Sub
+
+    <Fact>
+    Public Sub EdgesSeenBeyondARightAngleKeepTheirSign()
+        ' From (0, 0) the far edge of body 1 is seen at exactly 90 degrees; from (3, 2) an edge of
+        ' body 2 that crosses the station's level is seen beyond 90 degrees.
+        Dim model As String = Path.Combine(work, "quadrants.mod")
+        File.WriteAllLines(model, {"4", "1", "-2 1", "2 1", "2 2", "-2 2", "3", "1", "0 1", "4 4", "0 4"})
+        Dim pr As String = Path.Combine(work, "quadrants.pr")
+        File.WriteAllLines(pr, {"0 0", "3 2"})
+        AnswerFile(model)
+        Menu("Файл", "Открыть модель")
+        Ctl(Of RadioButton)("RadioButton2").Checked = True
+        AnswerFile(pr)
+        Click("btOpenRel")
+        Click("btCalc")
+        Ctl(Of ComboBox)("ComboBox1").SelectedIndex = 1
+        AssertColumn({24.91, -4.529}, "DGV_out", 1)
+        Ctl(Of ComboBox)("ComboBox1").SelectedIndex = 2
+        AssertColumn({24.108, 21.47}, "DGV_out", 1)
     End Sub
 
     <Fact>
@@ -41,6 +78,23 @@ Public Class CalcTests
         Click("btCalc")
         AssertColumn({0, 5, 3}, "DGV_out", 0)
         AssertColumn({2.246, 6.108, 5.485}, "DGV_out", 1)
+
+        ' A longer profile replaces the shown result, and a body picked before computing again
+        ' shows nothing of it.
+        File.AppendAllText(pr, "9 0" & vbCrLf)
+        AnswerFile(pr)
+        Click("btOpenRel")
+        Ctl(Of ComboBox)("ComboBox1").SelectedIndex = 1
+        Click("btCalc")
+        AssertColumn({2.246, 6.108, 5.485, 3.643}, "DGV_out", 1)
+
+        ' A fixed-step computation replaces the profile, which must be loaded again.
+        Ctl(Of RadioButton)("RadioButton1").Checked = True
+        Click("btCalc")
+        Ctl(Of RadioButton)("RadioButton2").Checked = True
+        Dim message = ExpectMessage()
+        Click("btCalc")
+        Assert.Equal("Не задан файл профиля!", message())
     End Sub
 
     <Fact>
@@ -50,6 +104,11 @@ Public Class CalcTests
         Assert.Equal("Введите координаты узлов многоугольника!", message())
         Menu("Модель", "Тестовая модель1")
         Ctl(Of RadioButton)("RadioButton2").Checked = True
+        Dim bad As String = Path.Combine(work, "bad.pr")
+        File.WriteAllText(bad, "0 0" & vbCrLf & "5" & vbCrLf)
+        AnswerFile(bad)
+        Click("btOpenRel")
+        Assert.StartsWith("Ошибка! Проверьте файл профиля!", Ctl(Of TextBox)("TextBoxCmd").Text)
         message = ExpectMessage()
         Click("btCalc")
         Assert.Equal("Не задан файл профиля!", message())
