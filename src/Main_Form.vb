@@ -67,7 +67,7 @@ Public Class Main_Form
         AddHandler ComboBox1.SelectedIndexChanged, AddressOf OutDat
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Main_Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.TextBox3.Enabled = False
         Dim arrsett() As String
 
@@ -131,7 +131,7 @@ Public Class Main_Form
         DGV_in(Ntel - 1).Parent = DirectCast(Me.TabControl1.TabPages(Ntel - 1), Control)
 
         DGV_in(Ntel - 1).Columns.Add("ColX" & CStr(Ntel), "X")
-        DGV_in(Ntel - 1).Columns.Add("ColX" & CStr(Ntel), "Z")
+        DGV_in(Ntel - 1).Columns.Add("ColZ" & CStr(Ntel), "Z")
         DGV_in(Ntel - 1).Columns(0).Width = 50
         DGV_in(Ntel - 1).Columns(1).Width = 50
 
@@ -695,28 +695,28 @@ Public Class Main_Form
 
                 For j As Integer = 0 To Ntel - 1
 
-                    Dim hPoint() As Double, plotPoint() As Double
+                    Dim bodyX() As Double, bodyZ() As Double
                     Dim gzt() As Double
                     Dim Nt As Integer
                     Dim sig As Double
 
-                    hPoint = DataProcess.DGVRead(Me.DGV_in(j), 0)
-                    plotPoint = DataProcess.DGVRead(Me.DGV_in(j), 1)
+                    bodyX = DataProcess.DGVRead(Me.DGV_in(j), 0)
+                    bodyZ = DataProcess.DGVRead(Me.DGV_in(j), 1)
 
-                    telo(j) = New telo(hPoint, plotPoint)
+                    telo(j) = New telo(bodyX, bodyZ)
 
-                    If hPoint.Length = 0 Then
+                    If bodyX.Length = 0 Then
                         MessageBox.Show("Введите координаты узлов многоугольника!", "Ошибка!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
 
-                    Nt = CInt(plotPoint.GetLength(0))
+                    Nt = CInt(bodyZ.GetLength(0))
                     sig = CDbl(Me.sigma(j).Text)
 
 
                     ' Points mode: the observation points come from the loaded profile file (x,
                     ' z).
-                    gzt = grav_dp.grav_comp(x, z, Nt, hPoint, plotPoint, sig) 'расчет для каждого тела
+                    gzt = grav_dp.grav_comp(x, z, Nt, bodyX, bodyZ, sig) 'расчет для каждого тела
 
                     For i As Integer = 0 To n - 1
                         gz(i) += gzt(i)
