@@ -23,7 +23,7 @@ Public Class Main_Form
     ''' </summary>
     Dim g(,) As Double
     Private telo() As telo
-    Dim apppath As String = Application.StartupPath.ToString
+    Dim apppath As String = Application.StartupPath
 
     Dim modpath As String, relpath As String, respath As String
 
@@ -55,7 +55,7 @@ Public Class Main_Form
         Me.TextBoxCmd.ReadOnly = True
         Me.TextBoxCmd.Multiline = True
         Me.TextBoxCmd.ForeColor = Color.DarkRed
-        Me.TextBoxCmd.Text = "Ввод координат тела осуществляется строго по часовой стрелке. Все размеры в километрах! Плотность в г/см^3. Ось Z направлена вниз!" & Chr(13) & Chr(10) & "Разделитель целой и дроброй части задан системой."
+        Me.TextBoxCmd.Text = "Ввод координат тела осуществляется строго по часовой стрелке. Все размеры в километрах! Плотность в г/см^3. Ось Z направлена вниз!" & vbCrLf & "Разделитель целой и дроброй части задан системой."
         Me.RadioButton1.Checked = True
         ComboBox1.Items.Add("Все тела")
         ComboBox1.SelectedIndex = 0
@@ -74,7 +74,7 @@ Public Class Main_Form
         If Not IO.Directory.Exists(apppath & "\settings") Then IO.Directory.CreateDirectory(apppath & "\settings")
         ' First run: default folders under the application directory.
         If Not IO.File.Exists(apppath & "\settings\path") Then IO.File.WriteAllText(apppath & "\settings\path",
-              apppath & "\model" & Chr(13) & Chr(10) & apppath & "\model" & Chr(13) & Chr(10) & apppath & "\result")
+              apppath & "\model" & vbCrLf & apppath & "\model" & vbCrLf & apppath & "\result")
 
         ' The file holds three lines: model folder, profile folder, result folder. Fewer lines
         ' make the indexing below fail.
@@ -123,21 +123,19 @@ Public Class Main_Form
         ReDim Preserve DGV_in(Ntel - 1)
         ReDim Preserve sigma(Ntel - 1)
 
-        Dim DGV As New DataGridView
-        DGV_in(Ntel - 1) = DGV
+        DGV_in(Ntel - 1) = New DataGridView
         DGV_in(Ntel - 1).Name = "DGV_in" & CStr(Ntel)
         DGV_in(Ntel - 1).Width = 160
         DGV_in(Ntel - 1).Height = 105
-        DGV_in(Ntel - 1).Parent = DirectCast(Me.TabControl1.TabPages(Ntel - 1), Control)
+        DGV_in(Ntel - 1).Parent = Me.TabControl1.TabPages(Ntel - 1)
 
         DGV_in(Ntel - 1).Columns.Add("ColX" & CStr(Ntel), "X")
         DGV_in(Ntel - 1).Columns.Add("ColZ" & CStr(Ntel), "Z")
         DGV_in(Ntel - 1).Columns(0).Width = 50
         DGV_in(Ntel - 1).Columns(1).Width = 50
 
-        Dim sig As New TextBox
-        sigma(Ntel - 1) = sig
-        sigma(Ntel - 1).Parent = DirectCast(Me.TabControl1.TabPages(Ntel - 1), Control)
+        sigma(Ntel - 1) = New TextBox
+        sigma(Ntel - 1).Parent = Me.TabControl1.TabPages(Ntel - 1)
         sigma(Ntel - 1).Left = 166
         sigma(Ntel - 1).Top = 35
         sigma(Ntel - 1).Width = 57
@@ -148,7 +146,7 @@ Public Class Main_Form
         sigma(Ntel - 1).Show()
 
         Dim Lab As New Label
-        Lab.Parent = DirectCast(Me.TabControl1.TabPages(Ntel - 1), Control)
+        Lab.Parent = Me.TabControl1.TabPages(Ntel - 1)
         Lab.Height = 30
         Lab.Text = "Избыточная плотность"
         Lab.Left = 162
@@ -162,7 +160,7 @@ Public Class Main_Form
         ' nothing to show.
         If x Is Nothing OrElse g Is Nothing OrElse num < 0 Then Exit Sub
 
-        Dim NN As Integer = CInt(x.Length)
+        Dim NN As Integer = x.Length
         Dim RowC As Integer = Me.DGV_out.RowCount
 
         If NN - RowC > 0 Then Me.DGV_out.Rows.Add(NN - RowC)
@@ -262,7 +260,7 @@ Public Class Main_Form
             Dim hmax, wmax As Double
             wmax = PicBox2.Width
             hmax = PicBox2.Height
-            Dim ResX, ResY As Double
+            Dim ResX As Double
             Dim dx, dy As Double
 
             'находим масштабные коэффициенты
@@ -289,8 +287,7 @@ Public Class Main_Form
             Dim lZ(telo.Length - 1) As Double
 
             For i As Integer = 0 To telo.Length - 1
-                Dim bodyZ() As Double = telo(i).SetZ
-                lZ(i) = SPGDCalc.MinArr(bodyZ)
+                lZ(i) = SPGDCalc.MinArr(telo(i).SetZ)
             Next
 
             ' вычисляем смещения начала координат
@@ -465,9 +462,9 @@ Public Class Main_Form
 
                     ' Written in the layout mnFileOpen reads back: count, density, then one "X Z"
                     ' line per vertex.
-                    savS = savS & CStr(bodyX.Length) & Chr(13) & Chr(10) & Me.sigma(j).Text & Chr(13) & Chr(10)
+                    savS = savS & CStr(bodyX.Length) & vbCrLf & Me.sigma(j).Text & vbCrLf
                     For i As Integer = 0 To bodyX.Length - 1
-                        savS = savS & CStr(bodyX(i)) & " " & CStr(bodyZ(i)) & Chr(13) & Chr(10)
+                        savS = savS & CStr(bodyX(i)) & " " & CStr(bodyZ(i)) & vbCrLf
                     Next
                 Next
 
@@ -494,7 +491,7 @@ Public Class Main_Form
                 ' When CheckBox1 is checked, the paths apply to this session only and the settings
                 ' file is left as it was.
                 If Not setForm.CheckBox1.Checked Then
-                    IO.File.WriteAllText(apppath & "\settings\path", setForm.TextBox1.Text & Chr(13) & Chr(10) & setForm.TextBox2.Text & Chr(13) & Chr(10) & setForm.TextBox3.Text)
+                    IO.File.WriteAllText(apppath & "\settings\path", setForm.TextBox1.Text & vbCrLf & setForm.TextBox2.Text & vbCrLf & setForm.TextBox3.Text)
                     modpath = setForm.TextBox1.Text
                     relpath = setForm.TextBox2.Text
                     respath = setForm.TextBox3.Text
@@ -638,7 +635,7 @@ Public Class Main_Form
                         Exit Sub
                     End If
 
-                    Nt = CInt(bodyZ.GetLength(0))
+                    Nt = bodyZ.GetLength(0)
 
                     sig = CDbl(Me.sigma(j).Text)
 
@@ -710,7 +707,7 @@ Public Class Main_Form
                         Exit Sub
                     End If
 
-                    Nt = CInt(bodyZ.GetLength(0))
+                    Nt = bodyZ.GetLength(0)
                     sig = CDbl(Me.sigma(j).Text)
 
 
@@ -782,11 +779,11 @@ Public Class Main_Form
 
             If SaveDial.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim app As String = SaveDial.FileName
-                Dim savS As String = "X G,мГал" & Chr(13) & Chr(10)
+                Dim savS As String = "X G,мГал" & vbCrLf
                 For i As Integer = 0 To gz.Length - 1
                     ' Saves the column currently selected in ComboBox1, rounded to 3 decimals.
                     ' gz.Length equals the number of profile points.
-                    savS = savS & CStr(x(i)) & " " & CStr(Math.Round(g(i, ComboBox1.SelectedIndex), 3)) & Chr(13) & Chr(10)
+                    savS = savS & CStr(x(i)) & " " & CStr(Math.Round(g(i, ComboBox1.SelectedIndex), 3)) & vbCrLf
                 Next
 
                 IO.File.WriteAllText(app, savS)
@@ -847,7 +844,7 @@ Public Class Main_Form
 
         Me.PicBox1.Refresh()
         Me.PicBox2.Refresh()
-        Me.TextBoxCmd.Text = "Ввод координат тела осуществляется строго по часовой стрелке. Все размеры в километрах! Плотность в г/см^3. Ось Z направлена вниз!" & Chr(13) & Chr(10) & "Разделитель целой и дроброй части задан системой."
+        Me.TextBoxCmd.Text = "Ввод координат тела осуществляется строго по часовой стрелке. Все размеры в километрах! Плотность в г/см^3. Ось Z направлена вниз!" & vbCrLf & "Разделитель целой и дроброй части задан системой."
         Me.Label7.Text = ""
 
         GC.Collect()
