@@ -115,9 +115,9 @@ Module DataProcess
     ''' <summary>
     ''' Keeps row positions: DBNull becomes NaN, so Arr(i) always matches grid row i.
     ''' </summary>
-    Public Function DGVRead(ByVal DGV As Windows.Forms.DataGridView, ByVal K As Integer, ByVal Rqaun As Integer) As Double()
-        Dim Arr(Rqaun - 1) As Double
-        For i = 0 To Rqaun - 1
+    Public Function DGVRead(ByVal DGV As Windows.Forms.DataGridView, ByVal K As Integer, ByVal Nrows As Integer) As Double()
+        Dim Arr(Nrows - 1) As Double
+        For i = 0 To Nrows - 1
             If IsDBNull(DGV.Rows(i).Cells(K).Value) Then
                 Arr(i) = Double.NaN
             Else
@@ -155,7 +155,7 @@ Module DataProcess
     ''' Reads columns Cstart through Cstop inclusive. Column Cstart alone decides how many rows are
     ''' read.
     ''' </summary>
-    Public Function DGVReadС(ByVal DGV As Windows.Forms.DataGridView, ByVal Cstart As Integer, ByVal Cstop As Integer) As Double(,)
+    Public Function DGVReadC(ByVal DGV As Windows.Forms.DataGridView, ByVal Cstart As Integer, ByVal Cstop As Integer) As Double(,)
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = Cstop - Cstart + 1

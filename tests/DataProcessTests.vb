@@ -21,7 +21,7 @@ Public Class DataProcessTests
             grid.Columns.Add("", "")
             grid.Rows.Add(1, 2)
             grid.Rows.Add(3, 4)
-            Assert.Equal(New Double(,) {{1, 2}, {3, 4}}, DGVReadС(grid, 0, 1))
+            Assert.Equal(New Double(,) {{1, 2}, {3, 4}}, DGVReadC(grid, 0, 1))
         End Using
     End Sub
 End Class
