@@ -60,8 +60,6 @@ Module DataProcess
     Public Function DGVRead(ByVal DGV As Windows.Forms.DataGridView, ByVal K As Integer) As Double()
 
         Dim RowCount As Integer = DGV.RowCount
-        Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim Count As Integer = 0
 
         Dim Count2 As Integer
         Dim l As Integer
@@ -70,7 +68,6 @@ Module DataProcess
 
 
                 Count2 = Count2 + 1
-            Else : Count = Count + 1
             End If
         Next
         ' Arr(Count2 - l) holds Count2 - l + 1 items. With 10 counted rows that gives 10 items
@@ -95,7 +92,6 @@ Module DataProcess
     Public Function DGVReadI(ByVal DGV As Windows.Forms.DataGridView, ByVal K As Integer) As Integer()
 
         Dim RowCount As Integer = DGV.RowCount
-        Dim ColumnCount As Integer = DGV.ColumnCount
         Dim Count As Integer = 0
         Dim l As Integer
         For i = 0 To RowCount - 1
@@ -134,7 +130,6 @@ Module DataProcess
     Public Function DGVReadD(ByVal DGV As Windows.Forms.DataGridView, ByVal K As Integer) As Date()
 
         Dim RowCount As Integer = DGV.RowCount
-        Dim ColumnCount As Integer = DGV.ColumnCount
         Dim Count As Integer = 0
         Dim l As Integer
         For i = 0 To RowCount - 1
@@ -159,8 +154,7 @@ Module DataProcess
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = Cstop - Cstart + 1
-        Dim Count As Integer = 0
-        Dim RowCount2, ColumnCount2 As Integer
+        Dim RowCount2 As Integer
         Dim l As Integer
 
         For i = 0 To RowCount - 1
@@ -199,9 +193,9 @@ Module DataProcess
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim ColumnCount2, RowCount2, ColumnCount1, RowCount1 As Integer
+        Dim ColumnCount2, RowCount2 As Integer
 
-        ColumnCount1 = Arr1.GetLength(0)
+        RowCount2 = Arr1.GetLength(0)
         ColumnCount2 = Arr1.GetLength(1)
 
 
@@ -225,10 +219,10 @@ Module DataProcess
         End If
 
 
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
         For j = 0 To ColumnCount2 - 1
-            For i = 0 To ColumnCount1 - 1
+            For i = 0 To RowCount2 - 1
                 DGV.Rows(i).Cells(j).Value = Arr1(i, j)
             Next
         Next
@@ -241,9 +235,9 @@ Module DataProcess
     Public Sub DGVWrite(ByVal Arr1(,) As Double, ByVal DGV As Windows.Forms.DataGridView, ByVal ns As Boolean, ByVal st As Integer)
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim ColumnCount2, RowCount2, ColumnCount1, RowCount1 As Integer
+        Dim ColumnCount2, RowCount2 As Integer
 
-        ColumnCount1 = Arr1.GetLength(0)
+        RowCount2 = Arr1.GetLength(0)
         ColumnCount2 = Arr1.GetLength(1)
         If Not ns Then
             If ColumnCount2 + st - ColumnCount > 0 Then
@@ -261,10 +255,10 @@ Module DataProcess
         End If
 
 
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
         For j = st To ColumnCount2 - 1 + st
-            For i = 0 To ColumnCount1 - 1
+            For i = 0 To RowCount2 - 1
                 DGV.Rows(i).Cells(j).Value = Arr1(i, j - st)
             Next
         Next
@@ -275,13 +269,13 @@ Module DataProcess
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim ColumnCount1 As Integer = Arr1.GetLength(0)
+        Dim RowCount2 As Integer = Arr1.GetLength(0)
         ' An empty grid gets one column so that column 0 exists.
         If ColumnCount = 0 Then DGV.Columns.Add("", "")
         DGV.Columns(0).ValueType = GetType(Double)
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
-        For i = 0 To CInt(ColumnCount1 - 1)
+        For i = 0 To RowCount2 - 1
             DGV.Rows(i).Cells(0).Value = Arr1(i)
         Next
 
@@ -290,12 +284,12 @@ Module DataProcess
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim ColumnCount1 As Integer = Arr1.GetLength(0)
+        Dim RowCount2 As Integer = Arr1.GetLength(0)
         If ColumnCount = 0 Then DGV.Columns.Add("", "")
         DGV.Columns(0).ValueType = GetType(Integer)
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
-        For i = 0 To CInt(ColumnCount1 - 1)
+        For i = 0 To RowCount2 - 1
             DGV.Rows(i).Cells(0).Value = Arr1(i)
         Next
 
@@ -304,7 +298,7 @@ Module DataProcess
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim ColumnCount1 As Integer = Arr1.GetLength(0)
+        Dim RowCount2 As Integer = Arr1.GetLength(0)
 
         ' Adds columns up to and including Ncol so that Cells(Ncol) exists. If the grid is already
         ' wider, nothing is added.
@@ -312,9 +306,9 @@ Module DataProcess
             DGV.Columns.Add("", "")
             DGV.Columns(i).ValueType = GetType(Double)
         Next
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
-        For i = 0 To CInt(ColumnCount1 - 1)
+        For i = 0 To RowCount2 - 1
             DGV.Rows(i).Cells(Ncol).Value = Arr1(i)
         Next
 
@@ -353,9 +347,9 @@ Module DataProcess
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
 
-        Dim ColumnCount2, RowCount2, ColumnCount1, RowCount1 As Integer
+        Dim ColumnCount2, RowCount2 As Integer
 
-        ColumnCount1 = Arr1.GetLength(0)
+        RowCount2 = Arr1.GetLength(0)
         ColumnCount2 = Arr1.GetLength(1)
 
         If ColumnCount2 - ColumnCount > 0 Then
@@ -364,10 +358,10 @@ Module DataProcess
 
             Next
         End If
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
         For j = 0 To ColumnCount2 - 1
-            For i = 0 To ColumnCount1 - 1
+            For i = 0 To RowCount2 - 1
                 DGV.Rows(i).Cells(j).Value = Arr1(i, j)
             Next
         Next
@@ -377,14 +371,14 @@ Module DataProcess
 
         Dim RowCount As Integer = DGV.RowCount
         Dim ColumnCount As Integer = DGV.ColumnCount
-        Dim ColumnCount1 As Integer = Arr1.GetLength(0)
+        Dim RowCount2 As Integer = Arr1.GetLength(0)
 
         For i = ColumnCount To Ncol
             DGV.Columns.Add("", "")
         Next
-        If ColumnCount1 - RowCount > 0 Then DGV.Rows.Add(ColumnCount1 - RowCount)
+        If RowCount2 - RowCount > 0 Then DGV.Rows.Add(RowCount2 - RowCount)
 
-        For i = 0 To CInt(ColumnCount1 - 1)
+        For i = 0 To RowCount2 - 1
             DGV.Rows(i).Cells(Ncol).Value = Arr1(i)
         Next
 
@@ -461,7 +455,7 @@ Module DataProcess
             ds.Dispose()
             da.Dispose()
         Catch ex As Exception
-            Windows.Forms.MessageBox.Show(ex.Message.ToString, "Ошибка", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
+            Windows.Forms.MessageBox.Show(ex.Message, "Ошибка", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             Return False
         End Try
 
