@@ -389,7 +389,7 @@ Public Class Main_Form
                 Dim currentRow As String()
                 Dim ArrX() As Double, ArrZ() As Double
                 Dim count As Integer
-                Dim ws As Integer, sigm As Double
+                Dim Nt As Integer, sigm As Double
 
                 Using parser
                     parser.TextFieldType = FieldType.Delimited
@@ -409,13 +409,13 @@ Public Class Main_Form
                         ' Model file layout per body: a vertex count line, a density line, then
                         ' that many "X Z" lines. It matches what mnFileSaveMod writes.
                         currentRow = parser.ReadFields()
-                        ws = CInt(currentRow(0))
+                        Nt = CInt(currentRow(0))
                         currentRow = parser.ReadFields()
                         sigm = CDbl(currentRow(0))
 
-                        ReDim Preserve ArrX(ws - 1)
-                        ReDim Preserve ArrZ(ws - 1)
-                        For i As Integer = 0 To ws - 1
+                        ReDim Preserve ArrX(Nt - 1)
+                        ReDim Preserve ArrZ(Nt - 1)
+                        For i As Integer = 0 To Nt - 1
                             currentRow = parser.ReadFields()
                             ' CDbl parses with the current culture, hence the status text about
                             ' the system decimal separator. CStr on save uses the same culture.
